@@ -60,9 +60,9 @@ Namespace My
     Friend Module MySettingsProperty
         
         <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
-        Friend ReadOnly Property Settings() As Global.PasswordInventory.My.MySettings
+        Friend ReadOnly Property Settings() As Global.PasswordInventory.MySettings
             Get
-                Return Global.PasswordInventory.My.MySettings.Default
+                Return Global.PasswordInventory.MySettings.Default
             End Get
         End Property
     End Module
