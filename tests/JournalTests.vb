@@ -7,10 +7,11 @@ Public Class JournalTests
 
     <Fact>
     Public Sub SavedDocumentLoadsBackAndHidesItsText()
-        Dim stored As String = TDES_Encryption.Encrypt(TDES_Encryption.Zip(Rtf), "")
+        Dim zipped As String = TDES_Encryption.Zip(Rtf)
+        Dim stored As String = TDES_Encryption.Encrypt(zipped, "")
 
         Assert.DoesNotContain("vault", stored)
-        Assert.DoesNotContain("vault", Encoding.UTF8.GetString(Convert.FromBase64String(stored)))
+        Assert.DoesNotContain(zipped, Encoding.UTF8.GetString(Convert.FromBase64String(stored)))
         Assert.Equal(Encoding.UTF8.GetBytes(Rtf), TDES_Encryption.UnZip(TDES_Encryption.Decrypt(stored, "")))
     End Sub
 
