@@ -99,6 +99,8 @@ Public Class Journal
                             cmd.ExecuteNonQuery()
 
                         End Using
+                    Else
+                        Exit Sub
                     End If
                 End If
             End Using
