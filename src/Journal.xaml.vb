@@ -13,8 +13,7 @@ Public Class Journal
         rte1.Options.Behavior.Save = DocumentCapability.Hidden
         rte1.Options.Behavior.CreateNew = DocumentCapability.Hidden
 
-        Dim ci = New System.Globalization.CultureInfo(My.Settings.SCCulture)
-        rte1.SpellChecker.Culture = ci
+        rte1.SpellChecker.Culture = New System.Globalization.CultureInfo(My.Settings.SCCulture)
 
         rte1.SpellChecker.SpellCheckMode = DevExpress.XtraSpellChecker.SpellCheckMode.AsYouType
 
