@@ -72,8 +72,7 @@ Public Class Journal
                 conn.Open()
 
                 If SelectedDocID = 9999999 Then
-                    Dim SQLString As String = ""
-                    SQLString = "INSERT INTO Journal (DocName, JournalData)VALUES (@DocName,@JournalData)"
+                    Dim SQLString As String = "INSERT INTO Journal (DocName, JournalData)VALUES (@DocName,@JournalData)"
 
                     Using cmd As New SQLiteCommand(SQLString, conn)
                         cmd.Parameters.Add(New SQLiteParameter("@DocName", tbDocName.Text))
@@ -85,8 +84,7 @@ Public Class Journal
                     Dim result As MessageBoxResult = MessageBox.Show("Are you sure you want to save the changes to " & tbDocName.Text & "?", "Save Changes", MessageBoxButton.YesNo, MessageBoxImage.Question)
 
                     If result = MessageBoxResult.Yes Then
-                        Dim SQLString As String = ""
-                        SQLString = "UPDATE Journal SET DocName=@DocName, JournalData=@JournalData
+                        Dim SQLString As String = "UPDATE Journal SET DocName=@DocName, JournalData=@JournalData
                            where ID = @ID"
 
                         Using cmd As New SQLiteCommand(SQLString, conn)
@@ -136,9 +134,7 @@ Public Class Journal
                 Using conn As New SQLiteConnection(ConnectionString)
                     conn.Open()
 
-                    Dim SQLString As String = ""
-
-                    SQLString = "Delete From Journal where ID = @ID"
+                    Dim SQLString As String = "Delete From Journal where ID = @ID"
 
                     Using cmd As New SQLiteCommand(SQLString, conn)
                         cmd.Parameters.Add(New SQLiteParameter("@ID", SelectedDocID))
